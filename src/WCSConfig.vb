@@ -34,7 +34,7 @@ Public Class WCSConfig
         Init_Chip()
     End Sub
 
-    Private Sub RadioButton_andere_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_andere.CheckedChanged
+    Private Sub RadioButton_andere_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_andere.CheckedChanged, RadioButton_EOS350.CheckedChanged, RadioButton_Nikon.CheckedChanged
         Init_Chip()
     End Sub
 
