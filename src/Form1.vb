@@ -1273,10 +1273,6 @@ Public Class Form1
         WCSnfo.ShowDialog()
     End Sub
 
-    Private Sub MainForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        Application.Exit()
-    End Sub
-
 
     Private Sub TextBox_Breitengrad_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_Breitengrad.Leave
 
