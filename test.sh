@@ -12,4 +12,4 @@ trap 'rm -rf "$MONO_REGISTRY_PATH"' EXIT
 "$here/stubs/hardware-keys.sh"
 
 cd "$here/tests/bin/Debug/net48"
-timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe Tests.dll -noshadow
+timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe Tests.dll -noshadow -parallel none
