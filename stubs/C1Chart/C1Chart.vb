@@ -25,7 +25,6 @@ Namespace C1.Win.C1Chart
                 GraphPane.CurveList(i).Points = New PointPairList(series(i).X.Values, series(i).Y.Values)
             Next
             AxisChange()
-            Invalidate()
             MyBase.Refresh()
         End Sub
     End Class
