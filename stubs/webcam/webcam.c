@@ -65,13 +65,14 @@ int capCreateCaptureWindowA(const char *title, int style, int x, int y, int widt
 
 int SendMessageA(int window, int message, int wparam, void *lparam)
 {
+    const char *file = camera_file();
     switch (message) {
     case WM_CAP_DRIVER_CONNECT:
-        return wparam == 0 && camera_file() != NULL;
+        return wparam == 0 && file != NULL;
     case WM_CAP_EDIT_COPY:
-        if (camera_file() == NULL)
+        if (file == NULL)
             return 0;
-        copy_frame(camera_file());
+        copy_frame(file);
         return 1;
     case WM_CAP_DRIVER_DISCONNECT:
     case WM_CAP_SET_SCALE:
