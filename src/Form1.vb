@@ -623,9 +623,9 @@ Public Class Form1
 
         bmpTemp = New Bitmap(bmpScreen)
 
-        ' The window reaches Start + 40, so starts above 600/440 would leave the 640x480 frame.
+        ' The window reaches Start + 40, so starts from 600/440 on would leave the 640x480 frame.
         ' Err_BildBereich latches: once set, all later searches are skipped until Stop clears it.
-        If ((Start_Y > 440 Or Start_Y < 0 Or Start_X > 600 Or Start_X < 0) And Err_BildBereich = False) Then
+        If ((Start_Y >= 440 Or Start_Y < 0 Or Start_X >= 600 Or Start_X < 0) And Err_BildBereich = False) Then
             Err_BildBereich = True
             MsgBox(SprachText(18), MsgBoxStyle.Information)
         End If
@@ -907,7 +907,8 @@ Public Class Form1
 
             MarkAntenne.Dispose()
             bmpTemp.Dispose()
-
+        Else
+            bmpTemp.Dispose()
         End If
 
     End Sub

@@ -25,6 +25,12 @@ Public Class Form1Tests
             Assert.Equal({10.0, 7.0, -4.0}, {series(0).X.Values(10), series(0).Y.Values(10), series(1).Y.Values(10)})
             Assert.Equal(Color.Gold.ToArgb(), Shown(form, 309, 197).ToArgb())
         End Using
+
+        ' A click 20 px from the right edge would take the search window out of the frame.
+        Using form As Form1 = StartedForm1()
+            Assert.Equal({"The star is too close to the edge of the picture. Press Stop, centre a star and start again."},
+                         Answering(Sub() ClickStar(form, 620, 200)))
+        End Using
     End Sub
 
     <Fact>
