@@ -13,9 +13,10 @@ Public Class WCSConfig
     ''' </summary>
     Dim SprachText(0 To 100) As String ' Array für die Sprachdatei
     ''' <summary>
-    ''' The key is opened writable because GetRegistry and the OK button both write to it.
+    ''' The key is opened writable, and made if missing, because GetRegistry and the OK button
+    ''' both write to it.
     ''' </summary>
-    Dim reg_RegData As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\WCS", True)
+    Dim reg_RegData As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\\WCS")
 
     Public Sub New()
         MyBase.New()
@@ -44,38 +45,38 @@ Public Class WCSConfig
         ' The buttons share GroupBox2, so at most one block applies. If none is checked, nothing
         ' changes.
         If RadioButton_Toucam.Checked = True Then
-            ' Preset strings use a comma as the decimal separator, and CDbl reads them with the
-            ' current culture.
-            TextBox_ChipX.Text = "3,6"
-            TextBox_ChipY.Text = "2,7"
+            ' Preset sizes are written with CStr and read back with CDbl, both in the current
+            ' culture.
+            TextBox_ChipX.Text = CStr(3.6)
+            TextBox_ChipY.Text = CStr(2.7)
             TextBox_ResX.Text = "640"
             TextBox_ResY.Text = "480"
             GroupBox_Chip.Enabled = False
         End If
         If RadioButton_EOS300.Checked = True Then
-            TextBox_ChipX.Text = "22,7"
-            TextBox_ChipY.Text = "15,1"
+            TextBox_ChipX.Text = CStr(22.7)
+            TextBox_ChipY.Text = CStr(15.1)
             TextBox_ResX.Text = "3077"
             TextBox_ResY.Text = "2048"
             GroupBox_Chip.Enabled = False
         End If
         If RadioButton_EOS20.Checked = True Then
-            TextBox_ChipX.Text = "22,5"
-            TextBox_ChipY.Text = "15,0"
+            TextBox_ChipX.Text = CStr(22.5)
+            TextBox_ChipY.Text = CStr(15.0)
             TextBox_ResX.Text = "3507"
             TextBox_ResY.Text = "2338"
             GroupBox_Chip.Enabled = False
         End If
         If RadioButton_EOS350.Checked = True Then
-            TextBox_ChipX.Text = "22,2"
-            TextBox_ChipY.Text = "14,8"
+            TextBox_ChipX.Text = CStr(22.2)
+            TextBox_ChipY.Text = CStr(14.8)
             TextBox_ResX.Text = "3456"
             TextBox_ResY.Text = "2304"
             GroupBox_Chip.Enabled = False
         End If
         If RadioButton_Nikon.Checked = True Then
-            TextBox_ChipX.Text = "23,7"
-            TextBox_ChipY.Text = "15,6"
+            TextBox_ChipX.Text = CStr(23.7)
+            TextBox_ChipY.Text = CStr(15.6)
             TextBox_ResX.Text = "3008"
             TextBox_ResY.Text = "2000"
             GroupBox_Chip.Enabled = False
@@ -172,11 +173,11 @@ Public Class WCSConfig
             End If
         Catch ex As Exception
         End Try
-        ' This Try is separate so the focal length is still evaluated when the chip values fail.
-        ' In that case the pixel sizes are 0 and both factors become 0.
+        ' This Try is separate so a wrong focal length still leaves the pixel size line. When the
+        ' chip values fail, the pixel sizes stay 0 and the factors keep their last values.
         Try
             ' CInt rounds a fractional focal length to a whole number.
-            If CInt(TextBox_Brennweite.Text) > 0 Then
+            If CInt(TextBox_Brennweite.Text) > 0 And PixelSizeX > 0 Then
                 ' 206 × pixel size in µm ÷ focal length in mm gives arcseconds per pixel. For
                 ' example, a Toucam pixel of 5.625 µm at 1000 mm gives 206 × 5.625 / 1000 ≈ 1.16".
                 ArcSecFaktorX = (206 * PixelSizeX / CInt(TextBox_Brennweite.Text))
@@ -287,6 +288,7 @@ Public Class WCSConfig
                     End If
                 End If
             End While
+            sr.Close()
             ' Eigenschaften der Controls Zuweisen
             Me.GroupBox_ArcSec.Text = SprachText(72)
             Me.GroupBox5.Text = SprachText(80)

@@ -30,6 +30,18 @@ Public Class DialogTests
             settings.Button_Cancel.PerformClick()
         End Using
         Assert.Equal("1000", Registry.LocalMachine.OpenSubKey("Software\\WCS").GetValue("Brennweite"))
+
+        ' Under a culture with a decimal point the presets give the same sizes.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Using settings As New WCSConfig
+                settings.Show()
+                Assert.Equal("Pixelsize X x Y = 5.62µm x 5.63µm" & vbCrLf & "1px X = 1.16"", Y =1.16""", settings.Label_Berechnung.Text)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>
