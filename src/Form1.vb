@@ -292,6 +292,7 @@ Public Class Form1
                     End If
                 End If
             Loop
+            sr.Close()
 
             GroupBox1.Text = SprachText(1)
             Label1.Text = SprachText(2)
@@ -542,21 +543,21 @@ Public Class Form1
         Dim i As Short
         For i = 20 To 470 Step 40
             If Not i = CInt(CamResY / 2) Then
-                FadenkreuzBild.DrawLine(New Pen(Color.Brown, 1), 0, i, CamResX, i)
+                FadenkreuzBild.DrawLine(Pens.Brown, 0, i, CamResX, i)
             End If
         Next
 
         For i = 20 To 630 Step 40
             If Not i = CamResX / 2 Then
-                FadenkreuzBild.DrawLine(New Pen(Color.Brown, 1), i, 0, i, CamResY)
+                FadenkreuzBild.DrawLine(Pens.Brown, i, 0, i, CamResY)
             End If
         Next
 
-        FadenkreuzBild.DrawLine(New Pen(Color.DarkOrange, 1), CInt(CamResX / 2 - 3), 0, CInt(CamResX / 2 - 3), CInt(CamResY))
-        FadenkreuzBild.DrawLine(New Pen(Color.DarkOrange, 1), CInt(CamResX / 2 + 3), 0, CInt(CamResX / 2 + 3), CInt(CamResY))
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, CInt(CamResX / 2 - 3), 0, CInt(CamResX / 2 - 3), CInt(CamResY))
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, CInt(CamResX / 2 + 3), 0, CInt(CamResX / 2 + 3), CInt(CamResY))
 
-        FadenkreuzBild.DrawLine(New Pen(Color.DarkOrange, 1), 0, CInt(CamResY / 2) - 3, CInt(CamResX), CInt(CamResY / 2) - 3)
-        FadenkreuzBild.DrawLine(New Pen(Color.DarkOrange, 1), 0, CInt(CamResY / 2) + 3, CInt(CamResX), CInt(CamResY / 2) + 3)
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, 0, CInt(CamResY / 2) - 3, CInt(CamResX), CInt(CamResY / 2) - 3)
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, 0, CInt(CamResY / 2) + 3, CInt(CamResX), CInt(CamResY / 2) + 3)
 
         Analysefenster.Image = CType(bmpTemp.Clone, Bitmap)
         FadenkreuzBild.Dispose()
@@ -1241,10 +1242,10 @@ Public Class Form1
 
             Case "PolhöheKorrektur"
                 TextBox_Info.Text = SprachText(37)
-                If Korr_Mittelwert * InvertRA > 0 Then
+                If Korr_Mittelwert * InvertDEC > 0 Then
                     TextBox_Info.AppendText(SprachText(38))
                 Else
-                    If Korr_Mittelwert * InvertRA < 0 Then
+                    If Korr_Mittelwert * InvertDEC < 0 Then
                         TextBox_Info.AppendText(SprachText(39))
                     End If
                 End If

@@ -88,6 +88,7 @@ Public Class WCSInfo
                     End If
                 End If
             Loop
+            objReader.Close()
             Label2.Text = SprachText(61) & " "
             Beschreibung.Text = SprachText(62)
             btn_Registrierung.Text = SprachText(63)
