@@ -907,10 +907,8 @@ Public Class Form1
             Analysefenster.Image = bmpTemp.Clone
 
             MarkAntenne.Dispose()
-            bmpTemp.Dispose()
-        Else
-            bmpTemp.Dispose()
         End If
+        bmpTemp.Dispose()
 
     End Sub
 
