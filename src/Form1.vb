@@ -564,7 +564,7 @@ Public Class Form1
         bmpTemp.Dispose()
     End Sub
 
-    Private Sub panel1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Analysefenster.MouseDown
+    Private Sub Analysefenster_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Analysefenster.MouseDown
         Dim StartpunktX As Integer
         Dim StartpunktY As Integer
 
@@ -1274,7 +1274,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub TextBox_Breitengrad_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_Breitengrad.Leave
+    Private Sub TextBox_Breitengrad_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_Breitengrad.Leave
 
         ' Parsing here only shows the format message on bad input. The raw text is stored either
         ' way.
@@ -1292,7 +1292,7 @@ Public Class Form1
         Call capDlgVideoFormat(hHwnd)       'Dialogfeld, um Video Format einzustellen
     End Sub
 
-    Private Sub TextBox_DEC_Stern_TextLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_DEC_Stern.Leave
+    Private Sub TextBox_DEC_Stern_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_DEC_Stern.Leave
 
         ' The value is parsed only for the format check and is not kept.
         Koordinatenparser(TextBox_DEC_Stern.Text)

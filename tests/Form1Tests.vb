@@ -170,7 +170,7 @@ Public Class Form1Tests
             Assert.StartsWith("Wrong Dataformat! -> 48x" & vbCrLf, wrong)
 
             form.TextBox_Breitengrad.Text = "50° 30' 00"""
-            CallHidden(form, "TextBox_Breitengrad_TextChanged", form.TextBox_Breitengrad, EventArgs.Empty)
+            CallHidden(form, "TextBox_Breitengrad_Leave", form.TextBox_Breitengrad, EventArgs.Empty)
             Assert.Equal("50° 30' 00""", Registry.LocalMachine.OpenSubKey("Software\\WCS").GetValue("Breitengrad"))
         End Using
     End Sub

@@ -90,7 +90,7 @@ Module Support
     ''' <summary>The user clicks at (x, y) on a frame with the star there.</summary>
     Sub ClickStar(ByVal form As Form1, ByVal x As Integer, ByVal y As Integer)
         SetHidden(form, "bmpScreen", Frame(x, y))
-        CallHidden(form, "panel1_MouseDown", form.Analysefenster, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+        CallHidden(form, "Analysefenster_MouseDown", form.Analysefenster, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
     End Sub
 
     ''' <summary>A frame with the star at (x, y) reaches the tracking, as Timer1 hands it on.</summary>
