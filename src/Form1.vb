@@ -349,10 +349,6 @@ Public Class Form1
 
     Private Sub OpenPreviewWindow()
 
-        ' Open preview window in picturebox
-        Dim iHeight As Integer = picCapture.Height
-        Dim iWidth As Integer = picCapture.Width
-
         ' Open Preview window in picturebox
         hHwnd = capCreateCaptureWindowA(CStr(iDevice), WS_VISIBLE Or WS_CHILD, 0, 0, 640, _
             480, picCapture.Handle.ToInt32, 0)
@@ -553,13 +549,13 @@ Public Class Form1
             End If
         Next
 
-        FadenkreuzBild.DrawLine(Pens.DarkOrange, CInt(CamResX / 2 - 3), 0, CInt(CamResX / 2 - 3), CInt(CamResY))
-        FadenkreuzBild.DrawLine(Pens.DarkOrange, CInt(CamResX / 2 + 3), 0, CInt(CamResX / 2 + 3), CInt(CamResY))
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, CInt(CamResX / 2 - 3), 0, CInt(CamResX / 2 - 3), CamResY)
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, CInt(CamResX / 2 + 3), 0, CInt(CamResX / 2 + 3), CamResY)
 
-        FadenkreuzBild.DrawLine(Pens.DarkOrange, 0, CInt(CamResY / 2) - 3, CInt(CamResX), CInt(CamResY / 2) - 3)
-        FadenkreuzBild.DrawLine(Pens.DarkOrange, 0, CInt(CamResY / 2) + 3, CInt(CamResX), CInt(CamResY / 2) + 3)
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, 0, CInt(CamResY / 2) - 3, CamResX, CInt(CamResY / 2) - 3)
+        FadenkreuzBild.DrawLine(Pens.DarkOrange, 0, CInt(CamResY / 2) + 3, CamResX, CInt(CamResY / 2) + 3)
 
-        Analysefenster.Image = CType(bmpTemp.Clone, Bitmap)
+        Analysefenster.Image = bmpTemp.Clone
         FadenkreuzBild.Dispose()
         bmpTemp.Dispose()
     End Sub
@@ -590,7 +586,6 @@ Public Class Form1
         If WebCamError = True Or btnStart.Enabled = True Then Exit Sub
 
         Dim rectCrop As Rectangle
-        Dim lngColourValue As Long
         Dim bmpTemp As Bitmap
         Dim MarkAntenne As Graphics
         Dim clrPixelColor As Color
@@ -600,7 +595,6 @@ Public Class Form1
         Dim x_plus As Integer
         Dim Center_X As Integer
         Dim Center_Y As Integer
-        Dim tmp_Delta As Integer
         Dim Differenz_Max_Min As Short = 80
         Dim invertiert As Boolean = False
         Dim einheit As String = ""
@@ -640,7 +634,6 @@ Public Class Form1
             For drawY As Integer = Start_Y To (Start_Y + Rad_Y) Step 1
                 For zaehler As Integer = Start_X To (Start_X + Rad_X) Step 1
                     clrPixelColor = bmpTemp.GetPixel(zaehler, drawY)
-                    lngColourValue = clrPixelColor.ToArgb
                     ' Luminance is R+G+B, range 0..765. Inverting maps a dark star on a bright sky
                     ' onto the same scale.
                     LumWert = CInt(clrPixelColor.R) + clrPixelColor.G + clrPixelColor.B
@@ -712,10 +705,10 @@ Public Class Form1
             End If
 
 
-            Diff_X = CShort(HM_X - Ursprung_X)
+            Diff_X = HM_X - Ursprung_X
             ' Y is taken as origin minus current because image rows grow downwards. Positive
             ' Diff_Y therefore means the star moved up on screen.
-            Diff_Y = CShort(Ursprung_Y - HM_Y)
+            Diff_Y = Ursprung_Y - HM_Y
 
             ' Origin averaging runs only for the first five fixes. Each call shifts MP_X/MP_Y down
             ' one slot, so after the fifth call slots 0..4 hold exactly those five positions.
@@ -741,8 +734,8 @@ Public Class Form1
             ' first five. This damps the error of a single first frame. Diffs computed before this
             ' point are relative to the first fix.
             If Messwerte_XY = 5 Then
-                Ursprung_X = Convert.ToInt32(Math.Round(MP_X_Mittelwert))
-                Ursprung_Y = Convert.ToInt32(Math.Round(MP_Y_Mittelwert))
+                Ursprung_X = MP_X_Mittelwert
+                Ursprung_Y = MP_Y_Mittelwert
             End If
 
             'Fadenkreuzdiameter berechnen
@@ -770,10 +763,10 @@ Public Class Form1
                 rectCrop = New Rectangle(HM_X - 20, HM_Y - 20, 40, 40)
 
                 'Fadenkreuz zeichnen
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), CInt(Ursprung_X - 3), CInt(0), CInt(Ursprung_X - 3), CInt(CamResY))
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), CInt(Ursprung_X + 3), CInt(0), CInt(Ursprung_X + 3), CInt(CamResY))
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), CInt(0), CInt(Ursprung_Y - 3), CInt(CamResX), CInt(Ursprung_Y - 3))
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), CInt(0), CInt(Ursprung_Y + 3), CInt(CamResX), CInt(Ursprung_Y + 3))
+                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), Ursprung_X - 3, 0, Ursprung_X - 3, CamResY)
+                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), Ursprung_X + 3, 0, Ursprung_X + 3, CamResY)
+                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), 0, Ursprung_Y - 3, CamResX, Ursprung_Y - 3)
+                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), 0, Ursprung_Y + 3, CamResX, Ursprung_Y + 3)
 
                 'Markierung als roten Kreis auf das Bild übertragen(mehr ein Oval)
                 MarkAntenne.DrawEllipse(New Pen(Color.Red, 2), rectCrop)
@@ -782,7 +775,7 @@ Public Class Form1
                 ' Samples then land on roughly one array slot per second.
                 If Last_X = 0 And Last_Y = 0 Then
                     StartZeit = Date.Now()
-                    Timer1.Interval = CDbl(1000)
+                    Timer1.Interval = 1000
                 End If
 
                 Status.AppendText(" " + SprachText(23) + ": " & CStr(StartZeit) & vbCrLf)
@@ -793,11 +786,11 @@ Public Class Form1
                 MesszeitSekunden = DateDiff("s", StartZeit, Date.Now)
                 Status.AppendText(" dt: " & CStr(MesszeitSekunden) & " Sekunden" + vbCrLf)
 
-                Last_X = CShort(HM_X)
-                Last_Y = CShort(HM_Y)
+                Last_X = HM_X
+                Last_Y = HM_Y
                 If Ursprung_X = 0 Or Ursprung_Y = 0 Then
-                    Ursprung_X = CShort(HM_X)
-                    Ursprung_Y = CShort(HM_Y)
+                    Ursprung_X = HM_X
+                    Ursprung_Y = HM_Y
                 End If
 
                 'MesszeitSekunden als Index nehmen
@@ -806,10 +799,10 @@ Public Class Form1
                     dy(CInt(MesszeitSekunden)) = CInt(Diff_Y * ArcSecFaktorY)
                     ' dy2 is Y minus X drift in raw pixels, without the arc-second factors. It is
                     ' the second chart series.
-                    dy2(CInt(MesszeitSekunden)) = CInt(Diff_Y - Diff_X)
+                    dy2(CInt(MesszeitSekunden)) = Diff_Y - Diff_X
 
-                    dpx(CInt(MesszeitSekunden)) = CInt(Diff_X)
-                    dpy(CInt(MesszeitSekunden)) = CInt(Diff_Y)
+                    dpx(CInt(MesszeitSekunden)) = Diff_X
+                    dpy(CInt(MesszeitSekunden)) = Diff_Y
 
                     dt(CInt(MesszeitSekunden)) = CInt(MesszeitSekunden)
 
@@ -852,21 +845,19 @@ Public Class Form1
                     If RadioButton_RA.Checked = True Then
                         ' Both text boxes are parsed again on every frame. A malformed entry
                         ' therefore raises the format message box on each tick while tracking.
-                        Dim y As Double = Sin(((CDbl(Koordinatenparser(TextBox_Breitengrad.Text)) - CDbl(Koordinatenparser(TextBox_DEC_Stern.Text))) * PI) / 180)
-                        Dim x As Double = Cos(CDbl(Koordinatenparser(TextBox_Breitengrad.Text)) * PI / 180)
+                        Dim y As Double = Sin(((Koordinatenparser(TextBox_Breitengrad.Text) - Koordinatenparser(TextBox_DEC_Stern.Text)) * PI) / 180)
+                        Dim x As Double = Cos(Koordinatenparser(TextBox_Breitengrad.Text) * PI / 180)
 
                         ' Drift rate: 228.6 times the vertical drift in pixels per minute of
                         ' elapsed time. Example: Diff_Y = 10 px after 120 s gives 228.6 * 10 / 2 =
                         ' 1143. In RA mode this is first scaled by sin(latitude - star
                         ' declination) / cos(latitude). At latitude 48° and declination 0° that
                         ' factor is about 1.11, giving about 1269.
-                        tmp_Delta = CInt((228.6 * y / x) * (Diff_Y / (MesszeitSekunden / 60)))
-                        Delta = tmp_Delta
-                        Status.AppendText(" ddA: " + CStr(tmp_Delta) + vbCrLf)
+                        Delta = CInt((228.6 * y / x) * (Diff_Y / (MesszeitSekunden / 60)))
+                        Status.AppendText(" ddA: " + CStr(Delta) + vbCrLf)
                     Else
-                        tmp_Delta = CInt(228.6 * (Diff_Y / (MesszeitSekunden / 60)))
-                        Delta = tmp_Delta
-                        Status.AppendText(" ddA: " + CStr(tmp_Delta) + vbCrLf)
+                        Delta = CInt(228.6 * (Diff_Y / (MesszeitSekunden / 60)))
+                        Status.AppendText(" ddA: " + CStr(Delta) + vbCrLf)
                     End If
 
                     ' Rolling mean of the last five Delta values. Slot 5 takes the newest value
@@ -896,8 +887,8 @@ Public Class Form1
                     rectCrop = New Rectangle(x_plus - 10, Last_Y - 10, 20, 20)
 
                     MarkAntenne.DrawEllipse(New Pen(Color.DimGray, 2), rectCrop)
-                    MarkAntenne.DrawLine(New Pen(Color.DimGray, 1), CInt(x_plus - 3), CInt(0), CInt(x_plus - 3), CInt(CamResY))
-                    MarkAntenne.DrawLine(New Pen(Color.DimGray, 1), CInt(x_plus + 3), CInt(0), CInt(x_plus + 3), CInt(CamResY))
+                    MarkAntenne.DrawLine(New Pen(Color.DimGray, 1), x_plus - 3, 0, x_plus - 3, CamResY)
+                    MarkAntenne.DrawLine(New Pen(Color.DimGray, 1), x_plus + 3, 0, x_plus + 3, CamResY)
                 Else
                     btnKorrektur.Enabled = False
                 End If
@@ -1000,7 +991,7 @@ Public Class Form1
         Dim rectCrop As Rectangle
 
         'X-Achse Anzeige
-        x_plus = CInt(Korr_Mittelwert)
+        x_plus = Korr_Mittelwert
 
         Dim x1_plus As Integer = 80
         Dim x2_plus As Integer = 540
@@ -1034,12 +1025,10 @@ Public Class Form1
                 Dim x2 As Short = CShort(CamResX / 2 + x_plus * InvertRA / 2)
 
                 rectCrop = New Rectangle(RotateX(x1, CInt(CamResY / 2)) - 10, RotateY(x1, CInt(CamResY / 2)) - 10, 20, 20)
-                Dim rectCrop1 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop1)
+                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop)
 
                 rectCrop = New Rectangle(RotateX(x2, CInt(CamResY / 2)) - 10, RotateY(x2, CInt(CamResY / 2)) - 10, 20, 20)
-                Dim rectCrop2 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop2)
+                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop)
 
                 KorrekturBild.DrawLine(New Pen(Color.DarkGray, 1), RotateX(x1 + 10, 237), RotateY(x1 + 10, 237), _
                                                                     RotateX(x2 - 10, 237), RotateY(x2 - 10, 237))
@@ -1063,12 +1052,10 @@ Public Class Form1
                 Dim x2 As Short = CShort(CamResX / 2 + x_plus * InvertRA / 2)
 
                 rectCrop = New Rectangle(RotateX(x1, 241) - 10, RotateY(x1, 241) - 10, 20, 20)
-                Dim rectCrop1 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop1)
+                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop)
 
                 rectCrop = New Rectangle(RotateX(x2, 239) - 10, RotateY(x2, 239) - 10, 20, 20)
-                Dim rectCrop2 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop2)
+                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop)
 
                 KorrekturBild.DrawLine(New Pen(Color.DarkGray, 1), RotateX(x1 - 10, 237), RotateY(x1 - 10, 237), _
                                        RotateX(x2 + 10, 237), RotateY(x2 + 10, 237))
@@ -1101,12 +1088,10 @@ Public Class Form1
                 Dim y2 As Short = CShort(CamResY / 2 + x_plus * InvertDEC / 2)
 
                 rectCrop = New Rectangle(RotateX(CInt(CamResX / 2), y1) - 10, RotateY(CInt(CamResX / 2), y1) - 10, 20, 20)
-                Dim rectCrop1 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop1)
+                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop)
 
                 rectCrop = New Rectangle(RotateX(CInt(CamResX / 2), y2) - 10, RotateY(CInt(CamResX / 2), y2) - 10, 20, 20)
-                Dim rectCrop2 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop2)
+                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop)
 
                 KorrekturBild.DrawLine(New Pen(Color.DarkGray, 1), RotateX(317, y1 + 10), RotateY(317, y1 + 10), _
                                         RotateX(317, y2 - 10), RotateY(317, y2 - 10))
@@ -1126,18 +1111,15 @@ Public Class Form1
                 ' These are two concentric circles of radius r-3 and r+3, where r =
                 ' x_plus*InvertDEC, centred at (600, 240) beside the small dark-red target circle.
                 ' x_plus was negated above, so r is positive here.
-                rectCrop = New Rectangle(600 - x_plus * InvertDEC - 3, CInt(CamResY / 2) - x_plus * InvertDEC - 3, _
+                Dim rectKreisAussen As New Rectangle(600 - x_plus * InvertDEC - 3, CInt(CamResY / 2) - x_plus * InvertDEC - 3, _
                                 x_plus * InvertDEC * 2 + 6, x_plus * InvertDEC * 2 + 6)
-                Dim rectCrop5 As Rectangle = rectCrop
-                rectCrop = New Rectangle(600 - x_plus * InvertDEC + 3, CInt(CamResY / 2) - x_plus * InvertDEC + 3, _
+                Dim rectKreisInnen As New Rectangle(600 - x_plus * InvertDEC + 3, CInt(CamResY / 2) - x_plus * InvertDEC + 3, _
                                 x_plus * InvertDEC * 2 - 6, x_plus * InvertDEC * 2 - 6)
-                Dim rectCrop6 As Rectangle = rectCrop
 
                 rectCrop = New Rectangle(590, CInt(CamResY / 2) - 10, 20, 20)
-                Dim rectCrop4 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.DarkRed, 2), rectCrop4)
-                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectCrop5)
-                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectCrop6)
+                KorrekturBild.DrawEllipse(New Pen(Color.DarkRed, 2), rectCrop)
+                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectKreisAussen)
+                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectKreisInnen)
 
                 KorrekturBild.DrawLine(New Pen(Color.DarkGreen, 1), 590, CInt(CamResY / 2) - 3, _
                     600 - x_plus * InvertDEC - 3, CInt(CamResY / 2) - 3)
@@ -1149,12 +1131,10 @@ Public Class Form1
                 Dim y2 As Short = CShort(CamResY / 2 - x_plus * InvertDEC / 2)
 
                 rectCrop = New Rectangle(RotateX(CInt(CamResX / 2), y1) - 10, RotateY(CInt(CamResX / 2), y1) - 10, 20, 20)
-                Dim rectCrop1 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop1)
+                KorrekturBild.DrawEllipse(New Pen(Color.Green, 2), rectCrop)
 
                 rectCrop = New Rectangle(RotateX(CInt(CamResX / 2), y2) - 10, RotateY(CInt(CamResX / 2), y2) - 10, 20, 20)
-                Dim rectCrop2 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop2)
+                KorrekturBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop)
 
                 KorrekturBild.DrawLine(New Pen(Color.DarkGray, 1), RotateX(317, y1 + 10), RotateY(317, y1 + 10), _
                                         RotateX(317, y2 - 10), RotateY(317, y2 - 10))
@@ -1173,18 +1153,15 @@ Public Class Form1
 
                 ' This is the same double circle as the other branch, centred at (40, 240) on the
                 ' left edge.
-                rectCrop = New Rectangle(40 - x_plus * InvertDEC - 3, CInt(CamResY / 2) - x_plus * InvertDEC - 3, _
+                Dim rectKreisAussen As New Rectangle(40 - x_plus * InvertDEC - 3, CInt(CamResY / 2) - x_plus * InvertDEC - 3, _
                                          x_plus * InvertDEC * 2 + 6, x_plus * InvertDEC * 2 + 6)
-                Dim rectCrop5 As Rectangle = rectCrop
-                rectCrop = New Rectangle(40 - x_plus * InvertDEC + 3, CInt(CamResY / 2) - x_plus * InvertDEC + 3, _
+                Dim rectKreisInnen As New Rectangle(40 - x_plus * InvertDEC + 3, CInt(CamResY / 2) - x_plus * InvertDEC + 3, _
                                          x_plus * InvertDEC * 2 - 6, x_plus * InvertDEC * 2 - 6)
-                Dim rectCrop6 As Rectangle = rectCrop
 
                 rectCrop = New Rectangle(30, CInt(CamResY / 2) - 10, 20, 20)
-                Dim rectCrop4 As Rectangle = rectCrop
-                KorrekturBild.DrawEllipse(New Pen(Color.DarkRed, 2), rectCrop4)
-                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectCrop5)
-                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectCrop6)
+                KorrekturBild.DrawEllipse(New Pen(Color.DarkRed, 2), rectCrop)
+                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectKreisAussen)
+                KorrekturBild.DrawEllipse(New Pen(Color.DarkGreen, 1), rectKreisInnen)
 
                 KorrekturBild.DrawLine(New Pen(Color.DarkGreen, 1), 50, CInt(CamResY / 2) - 3, _
                    40 + x_plus * InvertDEC + 3, CInt(CamResY / 2) - 3)
@@ -1194,7 +1171,7 @@ Public Class Form1
 
         End If
 
-        Analysefenster.Image = CType(bmpTemp.Clone, Bitmap)
+        Analysefenster.Image = bmpTemp.Clone
         bmpTemp.Dispose()
         KorrekturBild.Dispose()
     End Sub
@@ -1388,7 +1365,6 @@ Public Class Form1
         Dim Radius As Double
         Dim alpha_Radius As Double
         Dim alpha_new As Double
-        Dim result As Integer
         y_new = y - CInt(CamResY / 2)
         x_new = x - CInt(CamResX / 2)
         alpha_Radius = Atan(y_new / x_new)
@@ -1398,8 +1374,7 @@ Public Class Form1
         If x_new < 0 Then
             x_quer *= -1
         End If
-        result = CInt(CInt(CamResX / 2) + x_quer)
-        Return result
+        Return CInt(CInt(CamResX / 2) + x_quer)
     End Function
 
     ''' <summary>
@@ -1413,7 +1388,6 @@ Public Class Form1
         Dim Radius As Double
         Dim alpha_Radius As Double
         Dim alpha_new As Double
-        Dim result As Integer
         y_new = y - CInt(CamResY / 2)
         x_new = x - CInt(CamResX / 2)
         alpha_Radius = Atan(y_new / x_new)
@@ -1423,8 +1397,7 @@ Public Class Form1
         If x_new < 0 Then
             y_quer *= -1
         End If
-        result = CInt(CInt(CamResY / 2) + y_quer)
-        Return result
+        Return CInt(CInt(CamResY / 2) + y_quer)
     End Function
 
     Private Sub btn_calibrate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_calibrate.Click
@@ -1541,7 +1514,7 @@ Public Class Form1
             End If
 
             If CalibrationStep > 0 Then
-                Analysefenster.Image = CType(bmpTemp.Clone, Bitmap)
+                Analysefenster.Image = bmpTemp.Clone
                 FadenkreuzBild.Dispose()
                 bmpTemp.Dispose()
             End If
