@@ -350,8 +350,8 @@ Public Class Form1
     Private Sub OpenPreviewWindow()
 
         ' Open Preview window in picturebox
-        hHwnd = capCreateCaptureWindowA(CStr(iDevice), WS_VISIBLE Or WS_CHILD, 0, 0, 640, _
-            480, picCapture.Handle.ToInt32, 0)
+        hHwnd = capCreateCaptureWindowA(CStr(iDevice), WS_VISIBLE Or WS_CHILD, 0, 0, CamResX, _
+            CamResY, picCapture.Handle.ToInt32, 0)
 
         ' Connect to device
         If SendMessage(hHwnd, WM_CAP_DRIVER_CONNECT, iDevice, 0) Then
