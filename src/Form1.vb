@@ -587,11 +587,11 @@ Public Class Form1
 
         Dim rectCrop As Rectangle
         Dim bmpTemp As Bitmap
-        Dim MarkAntenne As Graphics
+        Dim MarkierungsBild As Graphics
         Dim clrPixelColor As Color
         Dim LumMin As Integer
         Dim LumWert As Integer
-        Dim dlx As Integer
+        Dim LumMax As Integer
         Dim x_plus As Integer
         Dim Center_X As Integer
         Dim Center_Y As Integer
@@ -625,15 +625,15 @@ Public Class Form1
             MsgBox(SprachText(18), MsgBoxStyle.Information)
         End If
 
-        dlx = 0
+        LumMax = 0
         LumMin = 1000
 
         If Err_BildBereich = False Then
 
             'Suchradius 40x40 um den Stern definieren
             For drawY As Integer = Start_Y To (Start_Y + Rad_Y) Step 1
-                For zaehler As Integer = Start_X To (Start_X + Rad_X) Step 1
-                    clrPixelColor = bmpTemp.GetPixel(zaehler, drawY)
+                For drawX As Integer = Start_X To (Start_X + Rad_X) Step 1
+                    clrPixelColor = bmpTemp.GetPixel(drawX, drawY)
                     ' Luminance is R+G+B, range 0..765. Inverting maps a dark star on a bright sky
                     ' onto the same scale.
                     LumWert = CInt(clrPixelColor.R) + clrPixelColor.G + clrPixelColor.B
@@ -643,7 +643,7 @@ Public Class Form1
                     End If
                     ' Lum keeps the raw 41x41 luminance patch, indexed relative to the window
                     ' corner. Timer2 reads it for the 3D chart.
-                    Lum(zaehler - Start_X, drawY - Start_Y) = LumWert
+                    Lum(drawX - Start_X, drawY - Start_Y) = LumWert
 
                     If LumMin > LumWert Then
                         LumMin = LumWert
@@ -655,16 +655,16 @@ Public Class Form1
                     ' HM_X/HM_Y.
                     If LumWert > (LumMin + Differenz_Max_Min) Then
 
-                        If zaehler > Fadenrahmen_X_plus Then
-                            Fadenrahmen_X_plus = zaehler
+                        If drawX > Fadenrahmen_X_plus Then
+                            Fadenrahmen_X_plus = drawX
                         End If
 
                         If drawY > Fadenrahmen_Y_plus Then
                             Fadenrahmen_Y_plus = drawY
                         End If
 
-                        If zaehler < Fadenrahmen_X_minus Then
-                            Fadenrahmen_X_minus = zaehler
+                        If drawX < Fadenrahmen_X_minus Then
+                            Fadenrahmen_X_minus = drawX
                         End If
 
                         If drawY < Fadenrahmen_Y_minus Then
@@ -674,13 +674,13 @@ Public Class Form1
                         Center_X = (Fadenrahmen_X_minus + Fadenrahmen_X_plus) / 2
                         Center_Y = (Fadenrahmen_Y_minus + Fadenrahmen_Y_plus) / 2
 
-                        ' dlx starts at 0 on each call, but HM_X/HM_Y are fields. If no pixel
+                        ' LumMax starts at 0 on each call, but HM_X/HM_Y are fields. If no pixel
                         ' passes the threshold, they keep the previous frame's values.
-                        If dlx < LumWert Then
+                        If LumMax < LumWert Then
                             Helligkeit_Max = LumWert
-                            HM_X = zaehler
+                            HM_X = drawX
                             HM_Y = drawY
-                            dlx = Helligkeit_Max
+                            LumMax = Helligkeit_Max
                         End If
 
                     End If
@@ -695,9 +695,9 @@ Public Class Form1
                 CalY = HM_Y
                 Center_X = HM_X
                 Center_Y = HM_Y
-                MarkAntenne = Graphics.FromImage(bmpTemp)
+                MarkierungsBild = Graphics.FromImage(bmpTemp)
                 Analysefenster.Image = bmpTemp.Clone
-                MarkAntenne.Dispose()
+                MarkierungsBild.Dispose()
 
                 bmpTemp.Dispose()
 
@@ -742,7 +742,7 @@ Public Class Form1
             Dim FadenDiameterX As Integer = Fadenrahmen_X_plus - Fadenrahmen_X_minus
             Dim FadenDiameterY As Integer = Fadenrahmen_Y_plus - Fadenrahmen_Y_minus
 
-            MarkAntenne = Graphics.FromImage(bmpTemp)
+            MarkierungsBild = Graphics.FromImage(bmpTemp)
 
             'Wenn HM_X und HM_Y > 20 sind, kann davon ausgegangen werden,
             'daß ein Stern gefunden wurde
@@ -763,13 +763,13 @@ Public Class Form1
                 rectCrop = New Rectangle(HM_X - 20, HM_Y - 20, 40, 40)
 
                 'Fadenkreuz zeichnen
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), Ursprung_X - 3, 0, Ursprung_X - 3, CamResY)
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), Ursprung_X + 3, 0, Ursprung_X + 3, CamResY)
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), 0, Ursprung_Y - 3, CamResX, Ursprung_Y - 3)
-                MarkAntenne.DrawLine(New Pen(Color.Maroon, 1), 0, Ursprung_Y + 3, CamResX, Ursprung_Y + 3)
+                MarkierungsBild.DrawLine(New Pen(Color.Maroon, 1), Ursprung_X - 3, 0, Ursprung_X - 3, CamResY)
+                MarkierungsBild.DrawLine(New Pen(Color.Maroon, 1), Ursprung_X + 3, 0, Ursprung_X + 3, CamResY)
+                MarkierungsBild.DrawLine(New Pen(Color.Maroon, 1), 0, Ursprung_Y - 3, CamResX, Ursprung_Y - 3)
+                MarkierungsBild.DrawLine(New Pen(Color.Maroon, 1), 0, Ursprung_Y + 3, CamResX, Ursprung_Y + 3)
 
                 'Markierung als roten Kreis auf das Bild übertragen(mehr ein Oval)
-                MarkAntenne.DrawEllipse(New Pen(Color.Red, 2), rectCrop)
+                MarkierungsBild.DrawEllipse(New Pen(Color.Red, 2), rectCrop)
 
                 ' The first valid fix starts the clock and switches the frame timer to 1 s.
                 ' Samples then land on roughly one array slot per second.
@@ -822,7 +822,7 @@ Public Class Form1
                 If CheckBox_Pfad.CheckState <> CheckState.Unchecked And MesszeitSekunden <= 1500 Then
                     'Tracking-Pfad anzeigen und alle 10 Sekunden einen goldenen Punkt zeichnen
                     For n As Integer = 10 To CInt(MesszeitSekunden) Step 10
-                        MarkAntenne.DrawEllipse(New Pen(Color.Gold, 2), dpx(n) + Ursprung_X - 1, Ursprung_Y - dpy(n) - 1, 2, 2)
+                        MarkierungsBild.DrawEllipse(New Pen(Color.Gold, 2), dpx(n) + Ursprung_X - 1, Ursprung_Y - dpy(n) - 1, 2, 2)
                     Next
                 End If
 
@@ -886,9 +886,9 @@ Public Class Form1
                     If x_plus > 635 Then x_plus = 635
                     rectCrop = New Rectangle(x_plus - 10, Last_Y - 10, 20, 20)
 
-                    MarkAntenne.DrawEllipse(New Pen(Color.DimGray, 2), rectCrop)
-                    MarkAntenne.DrawLine(New Pen(Color.DimGray, 1), x_plus - 3, 0, x_plus - 3, CamResY)
-                    MarkAntenne.DrawLine(New Pen(Color.DimGray, 1), x_plus + 3, 0, x_plus + 3, CamResY)
+                    MarkierungsBild.DrawEllipse(New Pen(Color.DimGray, 2), rectCrop)
+                    MarkierungsBild.DrawLine(New Pen(Color.DimGray, 1), x_plus - 3, 0, x_plus - 3, CamResY)
+                    MarkierungsBild.DrawLine(New Pen(Color.DimGray, 1), x_plus + 3, 0, x_plus + 3, CamResY)
                 Else
                     btnKorrektur.Enabled = False
                 End If
@@ -897,7 +897,7 @@ Public Class Form1
 
             Analysefenster.Image = bmpTemp.Clone
 
-            MarkAntenne.Dispose()
+            MarkierungsBild.Dispose()
         End If
         bmpTemp.Dispose()
 
@@ -1246,8 +1246,8 @@ Public Class Form1
     End Sub
 
     Private Sub ProgrammInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProgrammInfo.Click
-        Dim WCSnfo As New WCSInfo
-        WCSnfo.ShowDialog()
+        Dim InfoForm As New WCSInfo
+        InfoForm.ShowDialog()
     End Sub
 
 

@@ -271,17 +271,17 @@ Public Class WCSConfig
         Try
             ' diese Textdatei wird als Stream eingelesen.
             Dim sr As StreamReader = New StreamReader(LanguageFile, System.Text.Encoding.Default)
-            Dim strLineOfCode As String
+            Dim strLine As String
             Dim strIndex As String
             ' einlesen, bis zum  Ende.
             While sr.Peek >= 1
                 ' Einlesen einer Codezeile.
-                strLineOfCode = sr.ReadLine()
-                If strLineOfCode <> "" Then ' überspringe Leerzeilen
+                strLine = sr.ReadLine()
+                If strLine <> "" Then ' überspringe Leerzeilen
                     ' A line ":n" gives the index, and the next line holds the text. A non-numeric
                     ' index makes CInt throw.
-                    If strLineOfCode.Substring(0, 1) = ":" Then
-                        strIndex = strLineOfCode.Substring(1)
+                    If strLine.Substring(0, 1) = ":" Then
+                        strIndex = strLine.Substring(1)
                         ' At the end of the file ReadLine returns Nothing, so the entry stays
                         ' empty.
                         SprachText(CInt(strIndex)) = sr.ReadLine

@@ -14,17 +14,17 @@ Public Class WCSInfo
     Private Sub WCSInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Load Versionnumber
         Dim ProcessVersInfo As System.Diagnostics.FileVersionInfo
-        Dim archive As String
+        Dim exeVer As String
 
         ProcessVersInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location)
-        archive = ProcessVersInfo.FileVersion
+        exeVer = ProcessVersInfo.FileVersion
         'Load Language
         LadeSprachFile()
         'Programminfo ausgeben
         Dim myReg As New RegistriertCheck
         Dim Registriert As Boolean
         Registriert = myReg.CalcCode
-        Label_Info.Text = "WebCamScheinern " & "V" & archive & vbCrLf
+        Label_Info.Text = "WebCamScheinern " & "V" & exeVer & vbCrLf
         ' Must stay after LadeSprachFile, which fills SprachText(52) and SprachText(53).
         If Registriert = True Then
             Label_Info.Text += SprachText(52) & vbCrLf & vbCrLf
