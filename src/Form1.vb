@@ -693,11 +693,7 @@ Public Class Form1
             If CalibrationStep > 0 Then
                 CalX = HM_X
                 CalY = HM_Y
-                Center_X = HM_X
-                Center_Y = HM_Y
-                MarkierungsBild = Graphics.FromImage(bmpTemp)
                 Analysefenster.Image = bmpTemp.Clone
-                MarkierungsBild.Dispose()
 
                 bmpTemp.Dispose()
 
