@@ -69,22 +69,21 @@ Public Class WCSInfo
         ' Resolved next to the executable, not the working directory.
         LanguagePfad = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Language.txt"
         Try
-            Dim STR As String
+            Dim strLine As String
             ' Encoding.Default reads the file in the system ANSI code page.
             Dim objReader As New System.IO.StreamReader(LanguagePfad, System.Text.Encoding.Default)
-            Dim mystr, Id As String
+            Dim Id As String
             Do While objReader.Peek() >= 1
-                STR = objReader.ReadLine()
-                If STR <> "" Then
-                    If STR.Substring(0, 1) = ":" Then
+                strLine = objReader.ReadLine()
+                If strLine <> "" Then
+                    If strLine.Substring(0, 1) = ":" Then
                         'Id
-                        Id = STR.Substring(1)   'abschneiden des Doppelpunktes
+                        Id = strLine.Substring(1)   'abschneiden des Doppelpunktes
                         'Gleich darauf folgend, der Text
-                        mystr = objReader.ReadLine()
                         ' The text is the line right after the ":id" line. A later duplicate id
                         ' overwrites the earlier one. An id outside 0..100 or not numeric throws
                         ' and ends in the message below.
-                        SprachText(CInt(Id)) = mystr
+                        SprachText(CInt(Id)) = objReader.ReadLine()
                     End If
                 End If
             Loop
